@@ -21,15 +21,15 @@ Partial Class PharmacyStore_POApproval
         Dim _gen As New GenFunction
         _gen.CheckSession()
         Try
+            Dim dtHospital As DataTable
+            Dim _oBLL As New PharmacyStoreBLL
+            dtHospital = _oBLL.GetInventorySettingsForHospital()
+            QtyDecimal = dtHospital.Rows(0)("HON_DECIMAL")
+            invdecimal = dtHospital.Rows(0)("HON_INVENTORYDECIMAL")
             If Not IsPostBack Then
                 txtFrmDate.Value = DateTime.Now.AddMonths(-1).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
                 txtToDate.Value = DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
 
-                Dim dtHospital As DataTable
-                Dim _oBLL As New PharmacyStoreBLL
-                dtHospital = _oBLL.GetInventorySettingsForHospital()
-                QtyDecimal = dtHospital.Rows(0)("HON_DECIMAL")
-                invdecimal = dtHospital.Rows(0)("HON_INVENTORYDECIMAL")
                 SearchBtn_ServerClick(Nothing, Nothing)
 
             End If
