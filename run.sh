@@ -80,7 +80,11 @@ case "${1:-}" in
         dotnet build "$ROOT/tests/Tests.vbproj" -nologo -v:q
         packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
         SITE_URL=$URL mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-            "$ROOT/tests/bin/Tests.dll" ;;
+            "$ROOT/tests/bin/Tests.dll" | tee "$RUN/tests.log"
+        rc=${PIPESTATUS[0]}
+        # xunit's summary as the plain 'N passed, N failed' line
+        awk -F'[:,] *' '/Total:/ { print $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed, " $8 " skipped" }' "$RUN/tests.log"
+        exit "$rc" ;;
     stop) stop_site; pg_ctlcluster 15 main stop 2>/dev/null || true ;;
     *) sed -n '2,7p' "$0"; exit 2 ;;
 esac
