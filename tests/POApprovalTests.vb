@@ -93,13 +93,15 @@ Public Class POApprovalTests
     End Sub
 
     <Fact>
-    Public Sub ViewPODetails_ShowsTheHeaderAndTheLinesRounded()
+    Public Sub ViewPODetails_ShowsTheHeaderAndTheLinesRounded_AndLogsAFault()
         _site.SignIn("U01")
         Dim table = _site.PageMethod("ViewPODetails", "{""paramData"":{""pocslno"":""2"",""hocode"":""H1"",""QtyDecimal"":""2"",""RateRound"":""3""}}")
         For Each expected In {"PO/24/002", "CENTRAL SURGICAL STORE", "CARE PHARMA AGENCIES", "Urgent", "Deliver before the month end", "SURGICAL GLOVES 7.5", "GST 12%",
                           ">120.00<", ">5.200<", ">74.88<", "<b>655.20</b>", "data-itemCode='IT03'"}
             Assert.Contains(expected, table)
         Next
+        Assert.Equal("", _site.PageMethod("ViewPODetails", "{""paramData"":{""pocslno"":""x"",""hocode"":""H1"",""QtyDecimal"":""2"",""RateRound"":""3""}}"))
+        Assert.Contains("Method : ViewPODetails", File.ReadAllText(Site.RepoFile("site/App_Data/Log/Log_" & DateTime.Today.ToString("yyyyMMdd") & ".txt")))
     End Sub
 
     <Fact>

@@ -9,7 +9,7 @@ Public Class Site
     ''' <summary>The page or the delta of the last answer; the next postback sends its fields.</summary>
     Public Html As String
 
-    Private Shared Function RepoFile(ByVal relativePath As String) As String
+    Public Shared Function RepoFile(ByVal relativePath As String) As String
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until File.Exists(Path.Combine(folder, "db", "schema.sql"))
             folder = Path.GetDirectoryName(folder.TrimEnd(Path.DirectorySeparatorChar))
