@@ -14,7 +14,7 @@ URL=http://127.0.0.1:$PORT
 install() {
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y mono-fastcgi-server4 libmono-system-web-extensions4.0-cil \
-        nginx-light postgresql binutils-mingw-w64-x86-64 curl
+        nginx-light postgresql binutils-mingw-w64-x86-64 curl chromium chromium-driver
     service nginx stop >/dev/null 2>&1 || true
 }
 

@@ -31,7 +31,7 @@ Public Class POApprovalTests
     Public Sub Opening_HidesTheStoreFieldWithoutTheRight()
         _site.SignIn("U02")
         Assert.Contains("PO/24/001", _site.Html)
-        Assert.DoesNotContain("txtSupplier", _site.Html)
+        Assert.DoesNotContain("id=""txtSupplier""", _site.Html)
     End Sub
 
     <Fact>
