@@ -19,6 +19,7 @@ install() {
 }
 
 database() {
+    [ -d /etc/postgresql/15/main ] || pg_createcluster 15 main
     pg_ctlcluster 15 main status >/dev/null 2>&1 || pg_ctlcluster 15 main start
     runuser -u postgres -- psql -q -tc "SELECT 1 FROM pg_roles WHERE rolname = 'pharmacystore'" | grep -q 1 ||
         runuser -u postgres -- psql -q -c "CREATE ROLE pharmacystore LOGIN PASSWORD 'pharmacystore'"
