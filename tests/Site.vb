@@ -1,3 +1,6 @@
+' Every test class resets the one sample database, so the classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>A browser's session on the started site, and the sample data behind it.</summary>
 Public Class Site
 
