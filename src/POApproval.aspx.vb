@@ -62,7 +62,7 @@ Partial Class PharmacyStore_POApproval
                     searchstring = " PSC_DESC like '%" & paramData.Item("sFilter").ToUpper.Replace("'", "''") & "%' "
                     CentralStoreFil = "Y"
                     Dim _sessionsss As System.Web.SessionState.HttpSessionState = System.Web.HttpContext.Current.Session
-                    If _sessionsss.ToString().ToUpper = "SUPPORTADMIN" Then
+                    If _sessionsss("UserCode").ToString().ToUpper = "SUPPORTADMIN" Then
                         CentralStoreFil = "N"
                     End If
 
@@ -75,7 +75,7 @@ Partial Class PharmacyStore_POApproval
                             If rowCount > 50 Then
                                 Exit For
                             End If
-                            scriptStr.AppendLine("<li><a href='javascript:void(0)' onclick=""" & "javascript:InsertStore('" & StrConv(dr("PSC_DESC"), vbProperCase, 0) & "','" & dr("ST_CODE") & "');"">" & Regex.Replace(StrConv(dr("PSC_DESC"), vbProperCase, 0), Regex.Escape(paramData.Item("sFilter")), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData.Item("sFilter")).Replace("$", "$$") & "</span>", RegexOptions.IgnoreCase) & "</a></li>")
+                            scriptStr.AppendLine("<li><a href='javascript:void(0)' onclick=""" & "javascript:InsertStore('" & HttpUtility.HtmlEncode(HttpUtility.JavaScriptStringEncode(StrConv(dr("PSC_DESC"), vbProperCase, 0))) & "','" & dr("ST_CODE") & "');"">" & Regex.Replace(HttpUtility.HtmlEncode(StrConv(dr("PSC_DESC"), vbProperCase, 0)), Regex.Escape(HttpUtility.HtmlEncode(paramData.Item("sFilter"))), "<span style='color:red'>" & HttpUtility.HtmlEncode(paramData.Item("sFilter")).Replace("$", "$$") & "</span>", RegexOptions.IgnoreCase) & "</a></li>")
                             rowCount = rowCount + 1
                         Next
                         scriptStr.AppendLine("</Ul>")
@@ -123,7 +123,7 @@ Partial Class PharmacyStore_POApproval
                     sbIssueItem.AppendLine("<tr>")
                     sbIssueItem.AppendLine("<td><b>Store</b></td>")
                     sbIssueItem.AppendLine("<td><b>:</b></td>")
-                    sbIssueItem.AppendLine("<td><b>" & If(IsDBNull(row("PSC_DESC")), "", row("PSC_DESC")) & "</b></td>")
+                    sbIssueItem.AppendLine("<td><b>" & HttpUtility.HtmlEncode(If(IsDBNull(row("PSC_DESC")), "", row("PSC_DESC"))) & "</b></td>")
                     sbIssueItem.AppendLine("<td><b>Entered By</b></td>")
                     sbIssueItem.AppendLine("<td><b>:</b></td>")
                     sbIssueItem.AppendLine("<td><b>" & If(IsDBNull(row("USC_NAME")), "", row("USC_NAME")) & "</b></td>")
@@ -132,7 +132,7 @@ Partial Class PharmacyStore_POApproval
                     sbIssueItem.AppendLine("<tr>")
                     sbIssueItem.AppendLine("<td><b>Supplier</b></td>")
                     sbIssueItem.AppendLine("<td><b>:</b></td>")
-                    sbIssueItem.AppendLine("<td><div>" & If(IsDBNull(row("SUC_NAME")), "", row("SUC_NAME")) & "</div></td>")
+                    sbIssueItem.AppendLine("<td><div>" & HttpUtility.HtmlEncode(If(IsDBNull(row("SUC_NAME")), "", row("SUC_NAME"))) & "</div></td>")
                     sbIssueItem.AppendLine("<td><b>Order Type</b></td>")
                     sbIssueItem.AppendLine("<td><b>:</b></td>")
                     sbIssueItem.AppendLine("<td><b>" & If(IsDBNull(row("TYPEDESC")), "", row("TYPEDESC")) & "</b></td>")
@@ -142,7 +142,7 @@ Partial Class PharmacyStore_POApproval
                         sbIssueItem.AppendLine("<td><b>Remarks</b></td>")
                         sbIssueItem.AppendLine("<td><b>:</b></td>")
                         sbIssueItem.AppendLine("<td colspan='4'>")
-                        sbIssueItem.AppendLine("<b>" & If(IsDBNull(row("POC_REMARK")), "", row("POC_REMARK")) & "</b>")
+                        sbIssueItem.AppendLine("<b>" & HttpUtility.HtmlEncode(If(IsDBNull(row("POC_REMARK")), "", row("POC_REMARK"))) & "</b>")
                         sbIssueItem.AppendLine("</td>")
                         sbIssueItem.AppendLine("</tr>")
                     End If
@@ -170,7 +170,7 @@ Partial Class PharmacyStore_POApproval
                     For Each dr As DataRow In dtViewItems.Rows
                         sbIssueItem.AppendLine("<tr>")
                         sbIssueItem.AppendLine("<td>" & dr("SL") & "</td>")
-                        sbIssueItem.AppendLine("<td title='" & dr("ITC_DESC") & "'><div class='overflowEllipsis'>" & dr("ITC_DESC") & "</div></td>")
+                        sbIssueItem.AppendLine("<td title='" & HttpUtility.HtmlEncode(dr("ITC_DESC")) & "'><div class='overflowEllipsis'>" & HttpUtility.HtmlEncode(dr("ITC_DESC")) & "</div></td>")
                         sbIssueItem.AppendLine("<td>" & dr("ITC_ALIAS") & "</td>")
                         sbIssueItem.AppendLine("<td  style='text-align:right;'>" & FormatNumber(dr("PDN_QTY"), CInt(paramData.Item("QtyDecimal")), , , TriState.False) & "</td>")
                         sbIssueItem.AppendLine("<td style='padding-left:.5em;'>" & dr("ITC_PURTYPE") & "</td>")
@@ -183,7 +183,7 @@ Partial Class PharmacyStore_POApproval
                         sbIssueItem.AppendLine("<td style='padding-left:.5em;'>" & dr("TXC_DESC") & "</td>")
                         sbIssueItem.AppendLine("<td style='text-align:right;'>" & FormatNumber(dr("PDN_TAXAMT"), CInt(paramData.Item("QtyDecimal")), , , TriState.False) & "</td>")
                         sbIssueItem.AppendLine("<td style='text-align:right;'>" & FormatNumber(dr("PDN_VALUE"), CInt(paramData.Item("QtyDecimal")), , , TriState.False) & "</td>")
-                        sbIssueItem.AppendLine("<td style='text-align:right;width:.5em;'><img src='../Img/view.png' title='View Last Three Purchases' alt='' class='GetItem' data-itemCode='" & dr("IT_CODE") & "' data-itemName='" & dr("ITC_DESC") & "'>" & "</td>")
+                        sbIssueItem.AppendLine("<td style='text-align:right;width:.5em;'><img src='../Img/view.png' title='View Last Three Purchases' alt='' class='GetItem' data-itemCode='" & dr("IT_CODE") & "' data-itemName='" & HttpUtility.HtmlEncode(dr("ITC_DESC")) & "'>" & "</td>")
                         sbIssueItem.AppendLine("</tr>")
                     Next
                     sbIssueItem.AppendLine("</tbody>")
@@ -239,7 +239,7 @@ Partial Class PharmacyStore_POApproval
                         scriptStr.Append("<td>" & dr("bill") & "</td>")
                         scriptStr.Append("<td>" & CDate(dr("DAY")).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) & "</td>")
                         If Not IsDBNull(dr("Suplier")) Then
-                            scriptStr.Append("<td>" & StrConv(dr("Suplier"), vbProperCase, 0) & "</td>")
+                            scriptStr.Append("<td>" & HttpUtility.HtmlEncode(StrConv(dr("Suplier"), vbProperCase, 0)) & "</td>")
                         Else
                             scriptStr.Append("<td></td>")
                         End If
@@ -306,7 +306,7 @@ Partial Class PharmacyStore_POApproval
             If txtToDate.Value.Trim.Length > 0 Then
                 If _genFn.ConvertToDate(txtToDate.Value.Trim, ToDate, "dd/MM/yyyy") = False Then
                     _genFn.RunScript(Me, "ShowError('Warning','Invalid To Date ');", True)
-                    txtFrmDate.Focus()
+                    txtToDate.Focus()
                     Exit Sub
                 End If
             End If

@@ -13,6 +13,7 @@ Public Class POApprovalTests
 
     <Fact>
     Public Sub Opening_ListsLastMonthsPOsAwaitingApproval_WithTheStoreFieldForTheRight()
+        Site.Scalar("UPDATE supplier SET suc_name = 'D''SOUZA & SONS' WHERE su_code = 'SU02'; UPDATE po SET poc_repname = 'O''Neil' WHERE poc_slno = 2")
         Assert.Equal(Site.PageUrl, _site.SignIn("U01"))
         Assert.Contains("id=""txtFrmDate"" type=""text""", _site.Html)
         Assert.Contains("value=""" & DateTime.Today.AddMonths(-1).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & """", _site.Html)
@@ -25,6 +26,8 @@ Public Class POApprovalTests
         Assert.Contains("1234.57", _site.Html)          ' the hospital's 2 decimals
         Assert.Contains("var RateRound = '3'", _site.Html)
         Assert.Contains("id=""txtSupplier""", _site.Html)
+        Assert.Contains("<td title='D&#39;SOUZA &amp; SONS'", _site.Html)
+        Assert.Contains("O&#39;Neil", _site.Html)
     End Sub
 
     <Fact>
@@ -94,10 +97,11 @@ Public Class POApprovalTests
 
     <Fact>
     Public Sub ViewPODetails_ShowsTheHeaderAndTheLinesRounded_AndLogsAFault()
+        Site.Scalar("UPDATE item SET itc_desc = 'SURGEON''S GLOVES 7.5' WHERE it_code = 'IT03'; UPDATE po SET poc_remark = 'Rate < 5.50 & before the month end' WHERE poc_slno = 2")
         _site.SignIn("U01")
         Dim table = _site.PageMethod("ViewPODetails", "{""paramData"":{""pocslno"":""2"",""hocode"":""H1"",""QtyDecimal"":""2"",""RateRound"":""3""}}")
-        For Each expected In {"PO/24/002", "CENTRAL SURGICAL STORE", "CARE PHARMA AGENCIES", "Urgent", "Deliver before the month end", "SURGICAL GLOVES 7.5", "GST 12%",
-                          ">120.00<", ">5.200<", ">74.88<", "<b>655.20</b>", "data-itemCode='IT03'"}
+        For Each expected In {"PO/24/002", "CENTRAL SURGICAL STORE", "CARE PHARMA AGENCIES", "Urgent", "Rate &lt; 5.50 &amp; before the month end", "title='SURGEON&#39;S GLOVES 7.5'", "GST 12%",
+                          ">120.00<", ">5.200<", ">74.88<", "<b>655.20</b>", "data-itemCode='IT03' data-itemName='SURGEON&#39;S GLOVES 7.5'"}
             Assert.Contains(expected, table)
         Next
         Assert.Equal("", _site.PageMethod("ViewPODetails", "{""paramData"":{""pocslno"":""x"",""hocode"":""H1"",""QtyDecimal"":""2"",""RateRound"":""3""}}"))
@@ -114,13 +118,15 @@ Public Class POApprovalTests
     End Sub
 
     <Fact>
-    Public Sub LoadAjaxStore_ListsTheCentralStoresThatMatch()
+    Public Sub LoadAjaxStore_ListsTheCentralStoresThatMatch_AndAllForTheSupportAdmin()
         Assert.Contains("Session Expired", _site.PageMethod("LoadAjax", "{""paramData"":{""Type"":""STORE"",""sFilter"":""central"",""HoCode"":""H1""}}"))
         _site.SignIn("U01")
         Dim list = _site.PageMethod("LoadAjax", "{""paramData"":{""Type"":""STORE"",""sFilter"":""surgical"",""HoCode"":""H1""}}")
         Assert.Contains("InsertStore('Central Surgical Store','ST02');"">Central <span style='color:red'>surgical</span> Store", list)
         Assert.DoesNotContain("ST01", list)
         Assert.Contains("No Data Found", _site.PageMethod("LoadAjax", "{""paramData"":{""Type"":""STORE"",""sFilter"":""ward"",""HoCode"":""H1""}}"))
+        _site.SignIn("SUPPORTADMIN")
+        Assert.Contains("InsertStore('Ward Pharmacy','ST03')", _site.PageMethod("LoadAjax", "{""paramData"":{""Type"":""STORE"",""sFilter"":""ward"",""HoCode"":""H1""}}"))
     End Sub
 
 End Class

@@ -38,8 +38,10 @@ Public Class PageScriptTests
 
     <Fact>
     Public Sub StoreField_PicksAStoreThatSearchSends_AndTheRowsKeepTheirScriptAfterwards()
+        Site.Scalar("UPDATE store SET psc_desc = 'DOCTOR''S SURGICAL STORE' WHERE st_code = 'ST02'")
         Find("#txtSupplier").SendKeys("surg")
         Find("#divStoreList a").Click()
+        Assert.Equal("Doctor's Surgical Store", _browser.FindElement(By.Id("txtSupplier")).GetAttribute("value"))
         Assert.Equal("ST02", _browser.FindElement(By.Id("hidSuCode")).GetAttribute("value"))
         Find("#SearchBtn").Click()
         _wait.Until(Function(d) d.FindElements(By.CssSelector(".ViewButton")).Count = 1)
