@@ -61,8 +61,8 @@ Partial Class PharmacyStore_POApproval
                 Case "STORE"
                     searchstring = " PSC_DESC like '%" & paramData.Item("sFilter").ToUpper.Replace("'", "''") & "%' "
                     CentralStoreFil = "Y"
-                    Dim _sessionsss As System.Web.SessionState.HttpSessionState = System.Web.HttpContext.Current.Session
-                    If _sessionsss("UserCode").ToString().ToUpper = "SUPPORTADMIN" Then
+                    Dim _session As System.Web.SessionState.HttpSessionState = System.Web.HttpContext.Current.Session
+                    If _session("UserCode").ToString().ToUpper = "SUPPORTADMIN" Then
                         CentralStoreFil = "N"
                     End If
 
