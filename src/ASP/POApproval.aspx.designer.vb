@@ -303,15 +303,15 @@ Namespace ASP
             ctrl.TemplateControl = Me
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
             ctrl.ID = "hidpocslno"
-            AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control13
+            AddHandler ctrl.DataBinding, AddressOf Me.__DataBind__control13
             Return ctrl
         End Function
 
-        Public Sub __DataBinding__control13(ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Sub __DataBind__control13(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim Container As RepeaterItem
-            Dim dataBindingExpressionBuilderTarget As HtmlInputHidden = CType(sender, HtmlInputHidden)
-            Container = CType(dataBindingExpressionBuilderTarget.BindingContainer, RepeaterItem)
-            dataBindingExpressionBuilderTarget.Value = System.Convert.ToString(Container.DataItem("POC_SLNO"), CultureInfo.CurrentCulture)
+            Dim target As HtmlInputHidden = CType(sender, HtmlInputHidden)
+            Container = CType(target.BindingContainer, RepeaterItem)
+            target.Value = System.Convert.ToString(Container.DataItem("POC_SLNO"), CultureInfo.CurrentCulture)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
